@@ -22,6 +22,7 @@ Public Interface msPlugin
     ReadOnly Property Version As String
     Property enabled As Boolean
     Property Page As Monkeyspeak.Page
+    Property Dream As Furcadia.Net.DREAM
     Sub Start()
     ''' <summary>
     ''' ServerInstruction is ByRef, so an implementation that assigns to it changes the caller's
