@@ -16,20 +16,23 @@ Public Class BotProgramTests
         Return dialog
     End Function
 
+    ''' <summary>Domain, Path, Username, Password and Protocol as the dialog shows them.</summary>
+    Private Shared Function Fields(ByVal dialog As WebUI) As Object()
+        Return {dialog.TxtBxDomain.Text, dialog.TxtBxPath.Text, dialog.TxtBxUser.Text, dialog.TxtBxPwd.Text, dialog.ComboBoxProtocol.SelectedItem}
+    End Function
+
     <Fact>
     Public Sub DialogShowsTheSettingsFromTheFile()
         File.WriteAllText(Ini, "[Web]" & vbLf & "Domain = http://example.org" & vbLf & "Path = /bot" & vbLf & "UserName = alice" & vbLf & "Passwd = secret" & vbLf & "Proto = HTTP" & vbLf)
         Dim dialog As WebUI = ShowWebUI()
-        Assert.Equal({"example.org", "/bot", "alice", "secret", "HTTP"},
-                     {dialog.TxtBxDomain.Text, dialog.TxtBxPath.Text, dialog.TxtBxUser.Text, dialog.TxtBxPwd.Text, dialog.ComboBoxProtocol.SelectedItem})
+        Assert.Equal({"example.org", "/bot", "alice", "secret", "HTTP"}, Fields(dialog))
         dialog.Cancel_Button.PerformClick()
     End Sub
 
     <Fact>
     Public Sub SaveCreatesTheFileAndTheNextStartShowsWhatWasSaved()
         Dim dialog As WebUI = ShowWebUI()
-        Assert.Equal({"", "", "", "", "HTTP"},
-                     {dialog.TxtBxDomain.Text, dialog.TxtBxPath.Text, dialog.TxtBxUser.Text, dialog.TxtBxPwd.Text, dialog.ComboBoxProtocol.SelectedItem})
+        Assert.Equal({"", "", "", "", "HTTP"}, Fields(dialog))
         dialog.TxtBxDomain.Text = "bot.example.net"
         dialog.TxtBxPath.Text = "/web"
         dialog.TxtBxUser.Text = "bob"
@@ -37,8 +40,7 @@ Public Class BotProgramTests
         dialog.OK_Button.PerformClick()
 
         dialog = ShowWebUI()
-        Assert.Equal({"bot.example.net", "/web", "bob", "pw", "HTTP"},
-                     {dialog.TxtBxDomain.Text, dialog.TxtBxPath.Text, dialog.TxtBxUser.Text, dialog.TxtBxPwd.Text, dialog.ComboBoxProtocol.SelectedItem})
+        Assert.Equal({"bot.example.net", "/web", "bob", "pw", "HTTP"}, Fields(dialog))
         dialog.Cancel_Button.PerformClick()
     End Sub
 
