@@ -45,6 +45,16 @@ Public Class BotProgramTests
     End Sub
 
     <Fact>
+    Public Sub SaveKeepsAProtocolThatTheListLacks()
+        File.WriteAllText(Ini, "[Web]" & vbLf & "Proto = HTTPS" & vbLf)
+        Dim dialog As WebUI = ShowWebUI()
+        dialog.TxtBxPath.Text = "/web"
+        dialog.OK_Button.PerformClick()
+        Dim saved As New BotSettings(Ini)
+        Assert.Equal({"/web", "HTTPS"}, {saved.Path, saved.Proto})
+    End Sub
+
+    <Fact>
     Public Sub CancelWritesNothingAndClearEmptiesOptions()
         File.WriteAllText(Ini, "[Web]" & vbLf & "Path = /bot" & vbLf)
         Dim dialog As WebUI = ShowWebUI()

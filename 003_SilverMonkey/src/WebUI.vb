@@ -7,8 +7,8 @@ Public Class WebUI
         cBot.Path = TxtBxPath.Text
         cBot.UserName = TxtBxUser.Text
         cBot.Passwd = TxtBxPwd.Text
-        ' Requires a selection; the list holds only "HTTP".
-        cBot.Proto = ComboBoxProtocol.SelectedItem.ToString
+        ' The list holds only "HTTP"; with no selection the protocol read from the file is kept.
+        cBot.Proto = If(ComboBoxProtocol.SelectedItem, cBot.Proto)
         cBot.SaveBotSettings()
     End Sub
 
