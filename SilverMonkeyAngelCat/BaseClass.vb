@@ -208,7 +208,7 @@ Public Class BaseClass
     ''' If no furre in the list has this shortname, a new FURRE is returned with only Name set.
     ''' %NAME is set either way.
     ''' </summary>
-    Public Function NametoFurre(ByRef sname As String, Optional ByRef UbdateMSVariableName As Boolean = False) As FURRE
+    Public Function NametoFurre(ByRef sname As String, Optional ByRef UpdateMSVariableName As Boolean = False) As FURRE
         Dim foundFurre As New FURRE
         foundFurre.Name = sname
 
@@ -218,7 +218,7 @@ Public Class BaseClass
                 Exit For
             End If
         Next
-        If UbdateMSVariableName Then Page.SetVariable("%NAME", sname, True)
+        If UpdateMSVariableName Then Page.SetVariable("%NAME", sname, True)
         Return foundFurre
     End Function
 

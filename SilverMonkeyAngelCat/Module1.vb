@@ -1,5 +1,5 @@
 Imports System.Text.RegularExpressions
-Module Modunle1
+Module Module1
 
     Public Const VarPrefix As String = "%"
     Private Const REGEX_NameFilter As String = "[^a-zA-Z0-9\0x0020_.]+"
