@@ -76,7 +76,7 @@ Public Class BaseClass
                                                                  ' Compares with the channel stored by MessagePump,
                                                                  ' trimmed and case-insensitive; unlike the
                                                                  ' conditions, "=" and "@" are not stripped here.
-                                                                 Return ((((channelName.ToLower.Trim = ActiveChannel.ToLower.Trim) And IsBot(msHost.Player) = False)))
+                                                                 Return channelName.ToLower.Trim = ActiveChannel.ToLower.Trim And IsBot(msHost.Player) = False
                                                              End Function, "(0:2021) When the the bot receives a message from the group channel named {...},")
 
 
@@ -178,8 +178,7 @@ Public Class BaseClass
         Dim _number As Double = 0
         'if it is a variable, read variable
         If reader.PeekVariable = True Then
-            Dim ms_VarName As String = (reader.ReadVariable(addIfNotExist).Value).ToString
-            Double.TryParse(ms_VarName, _number)
+            Double.TryParse(reader.ReadVariable(addIfNotExist).Value.ToString, _number)
         ElseIf reader.PeekNumber = True Then
             _number = reader.ReadNumber
         End If
