@@ -69,8 +69,8 @@ Public Class BaseClass
 
         ' Fires for any channel message except the bot's own, so the bot never reacts to what it
         ' sends.
-        Page.SetTriggerHandler(TriggerCategory.Cause, &H7E4, Function(reader As TriggerReader) (IsBot(msHost.Player) = False), "(0:2020) When the the bot receives a message from a group channel,")
-        Page.SetTriggerHandler(TriggerCategory.Cause, &H7E5, Function(reader As TriggerReader)
+        Page.SetTriggerHandler(TriggerCategory.Cause, 2020, Function(reader As TriggerReader) (IsBot(msHost.Player) = False), "(0:2020) When the the bot receives a message from a group channel,")
+        Page.SetTriggerHandler(TriggerCategory.Cause, 2021, Function(reader As TriggerReader)
                                                                  Dim channelName As String
                                                                  channelName = reader.ReadString(True)
                                                                  ' Compares with the channel stored by MessagePump,
@@ -81,7 +81,7 @@ Public Class BaseClass
 
 
         ' active channel
-        Page.SetTriggerHandler(TriggerCategory.Condition, &H7E4, Function(reader As TriggerReader)
+        Page.SetTriggerHandler(TriggerCategory.Condition, 2020, Function(reader As TriggerReader)
                                                                      Dim channelName As String = reader.ReadString(True)
                                                                      Dim regex As New Regex(GroupChannelFilter)
                                                                      ' Conditions parse msHost.Data again instead of
@@ -93,7 +93,7 @@ Public Class BaseClass
                                                                      ' "@Chat" and "chat" count as equal.
                                                                      Return (channelName.ToLower.Trim.Replace("=", "").Replace("@", "") = match.Groups(2).Value.ToLower.Trim.Replace("=", "").Replace("@", ""))
                                                                  End Function, "(1:2020) and the active channel is named {...},")
-        Page.SetTriggerHandler(TriggerCategory.Condition, &H7E5, Function(reader As TriggerReader)
+        Page.SetTriggerHandler(TriggerCategory.Condition, 2021, Function(reader As TriggerReader)
                                                                      Dim channelName As String = reader.ReadString(True)
                                                                      Dim regex As New Regex(GroupChannelFilter)
                                                                      Dim match As Match = regex.Match(msHost.Data)
@@ -102,9 +102,9 @@ Public Class BaseClass
                                                                      Return (Not channelName.ToLower.Trim.Replace("=", "").Replace("@", "") = match.Groups(2).Value.ToLower.Trim.Replace("=", "").Replace("@", ""))
                                                                  End Function, "(1:2021) and the active channel is not named {...},")
 
-        Page.SetTriggerHandler(TriggerCategory.Effect, &H7E5, AddressOf SendMessageChan, "(5:2021) send message {...} to channel {...}.")
-        Page.SetTriggerHandler(TriggerCategory.Effect, &H7E6, AddressOf MessageVariable, "(5:2022) set variable %Variable to the channel message.")
-        Page.SetTriggerHandler(TriggerCategory.Effect, &H7E7, AddressOf NameVariable, "(5:2023) set variable %Variable to the name of the active channel.")
+        Page.SetTriggerHandler(TriggerCategory.Effect, 2021, AddressOf SendMessageChan, "(5:2021) send message {...} to channel {...}.")
+        Page.SetTriggerHandler(TriggerCategory.Effect, 2022, AddressOf MessageVariable, "(5:2022) set variable %Variable to the channel message.")
+        Page.SetTriggerHandler(TriggerCategory.Effect, 2023, AddressOf NameVariable, "(5:2023) set variable %Variable to the name of the active channel.")
 
     End Sub
 
